@@ -309,4 +309,104 @@ namespace HaloBitmapInterface.Halo1
             ER.Position += 88;
         }
     }
+
+    /// <summary>
+    /// The values of the enums below are cast directly from the shorts in the file, so their
+    /// numbers must match the format and must not be renumbered.
+    /// </summary>
+    public enum BitmapType : short
+    {
+        Textures_2D = 0,
+        Textures_3D = 1,
+        CubeMaps = 2,
+        Sprites = 3,
+        Interface_Bitmaps = 4,
+        Unknown = 5
+    }
+
+    public enum BitmapFormat : short
+    {
+        Compressed_Color_Key_Transparency = 0,
+        Compressed_Explicit_Alpha = 1,
+        Compressed_Interpolated_Alpha = 2,
+        Colour_16bit = 3,
+        Colour_32bit = 4,
+        Monochrome = 5,
+        Color_8_Bit = 6
+    }
+
+    public enum BitmapUsage : short
+    {
+        Alpha_Blend = 0,
+        Default = 1,
+        Height_Map = 2,
+        Detail_Map = 3,
+        Light_Map = 4,
+        Vector_Map = 5
+    }
+
+    [System.Flags]
+    public enum UsageFlags : short
+    {
+        None = 0,
+        Enable_Diff_Dith = 1,
+        Disable_Height_Comp = (1 << 1),
+        Uniform_Sprite_Sequences = (1 << 2),
+        Filthy_Sprite_Bug_Fix = (1 << 3)
+    }
+
+    public enum SpriteSize : short
+    {
+        Size_32_32 = 0,
+        Size_64_64 = 1,
+        Size_128_128 = 2,
+        Size_256_256 = 3,
+        Size_512_512 = 4
+    }
+
+    public enum SpriteMix : short
+    {
+        Blend = 0,
+        Multiply = 1,
+        DoubleMultiply = 2,
+        Zero = 3
+    }
+
+    public enum ForceFormat : short
+    {
+        None = 0
+    }
+
+    public enum BitmapType_2 : short
+    {
+        Textures_2D = 0,
+        Textures_3D = 1,
+        CubeMaps = 2,
+        White = 3
+    }
+
+    public enum BitmapDataFormat : short
+    {
+        /// <summary>
+        /// The gaps named Unused keep the later members at their numbers in the file.
+        /// </summary>
+        A8 = 0,
+        Y8 = 1,
+        AY8 = 2,
+        A8Y8 = 3,
+        Unused1 = 4,
+        Unused2 = 5,
+        R5G6B5 = 6,
+        Unused3 = 7,
+        A1R5G5B5 = 8,
+        A4R4G4B4 = 9,
+        X8R8G8B8 = 10,
+        A8R8G8B8 = 11,
+        Unused4 = 12,
+        Unused5 = 13,
+        DXT1 = 14,
+        DXT3 = 15,
+        DXT5 = 16,
+        P8Bump = 17
+    }
 }
