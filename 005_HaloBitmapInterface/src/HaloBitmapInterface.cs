@@ -221,6 +221,10 @@ namespace HaloBitmapInterface
                     break;
             }
 
+            if(ErrorFlag) {
+                EW.WriteError(new Exception("The bitmap header is invalid or holds no bitmaps."), FileOpen);
+            }
+
             ER.Close();
         }
 
