@@ -289,6 +289,9 @@ namespace Halo_2_Map_Editor_Launcher
             // Assigning Text fires renamemaptxt_TextChanged, which writes the same value back, so
             // InfoKey must already be open at this point.
             renamemaptxt.Text = RenameMapTo;
+            renamemap.Checked = RenameMap;
+            scenariotocustom.Checked = CopyMapToCustom;
+            scenariotodefault.Checked = CopyMapToDefault;
             Gravemind = (string)InfoKey.GetValue("Gravemind");
             Entity = (string)InfoKey.GetValue("Entity");
             Alteration = (string)InfoKey.GetValue("Alteration");
@@ -470,13 +473,12 @@ namespace Halo_2_Map_Editor_Launcher
                     // Writing back to the box fires renamemaptxt_TextChanged, so the stripped name
                     // is also saved.
                     renamemaptxt.Text = renamemaptxt.Text.Replace(".map", ""); //Strips .map to just copy name
-                    // Path.Combine("mymap", ".map") gives "mymap\.map", and removing backslashes
-                    // leaves "mymap.map". Any backslash the user typed is dropped too. An empty
+                    // "mymap" gives "mymap.map". Any backslash the user typed is dropped. An empty
                     // name gives ".map".
-                    renameCommand = "&&rename \"" + scenarioPath + scenarioName + "\" \"" + Path.Combine(renamemaptxt.Text, ".map").Replace(@"\", "") + "\""; //renames copy name
+                    renameCommand = "&&rename \"" + scenarioPath + scenarioName + "\" \"" + (renamemaptxt.Text + ".map").Replace(@"\", "") + "\""; //renames copy name
                     // The rename runs before the copy in the command line, so the copy must use
                     // the new name.
-                    scenarioName = Path.Combine(renamemaptxt.Text, ".map").Replace(@"\", ""); //renames string to copy name
+                    scenarioName = (renamemaptxt.Text + ".map").Replace(@"\", ""); //renames string to copy name
                 }
                 // The custom folder is checked first; the boxes are exclusive anyway.
                 if (scenariotocustom.Checked)
