@@ -93,7 +93,7 @@ namespace Bitmap_Extractor_H2.Tests
             string Broken = Path.Combine(Folder, "broken.bitmap");
             File.WriteAllBytes(Broken, new byte[300]);
             Main.OpenTag(Broken);
-            Assert.Null(Main.Tag);
+            Assert.Null(Main.BitmapTag);
             Assert.Empty(Images.Items);
             Assert.False(Main.Extract(Path.Combine(Folder, "none.png"), true));
             Main.Dispose();

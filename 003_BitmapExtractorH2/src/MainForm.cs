@@ -38,7 +38,7 @@ namespace Bitmap_Extractor_H2
         /// <summary>
         /// The open tag; null until a tag has loaded without error.
         /// </summary>
-        public HaloBitmapInterface.HaloBitmapInterface Tag;
+        public HaloBitmapInterface.HaloBitmapInterface BitmapTag;
 
         public MainForm()
         {
@@ -346,13 +346,13 @@ namespace Bitmap_Extractor_H2
             var T = new HaloBitmapInterface.HaloBitmapInterface(FileName, 0);
             if (T.ErrorFlag)
             {
-                Tag = null;
+                BitmapTag = null;
                 FileLbl.Image = Resources.Error_Small;
                 FileLbl.Text = "      " + Path.GetFileName(FileName) + " could not be read; see HBIDebug.txt.";
                 PreviewBox.Image = Resources.Error;
                 return;
             }
-            Tag = T;
+            BitmapTag = T;
             FileLbl.Image = null;
             FileLbl.Text = FileName;
             if (T.Version == HaloBitmapInterface.HaloBitmapInterface.HaloVersion.HaloCE)
@@ -366,14 +366,14 @@ namespace Bitmap_Extractor_H2
 
         void ImagesList_SelectedIndexChanged(object sender, EventArgs e)
         {
-            if (Tag == null || ImagesList.SelectedIndex < 0) return;
-            PreviewBox.Image = Tag.GetImage(ImagesList.SelectedIndex, DevILScaleType.Fit, PreviewBox.Width - 2, PreviewBox.Height - 2) ?? Resources.Error;
+            if (BitmapTag == null || ImagesList.SelectedIndex < 0) return;
+            PreviewBox.Image = BitmapTag.GetImage(ImagesList.SelectedIndex, DevILScaleType.Fit, PreviewBox.Width - 2, PreviewBox.Height - 2) ?? Resources.Error;
         }
 
         void ViewBtn_Click(object sender, EventArgs e)
         {
-            if (Tag == null || ImagesList.SelectedIndex < 0) return;
-            System.Drawing.Bitmap Image = Tag.GetImage(ImagesList.SelectedIndex, DevILScaleType.None, 0, 0);
+            if (BitmapTag == null || ImagesList.SelectedIndex < 0) return;
+            System.Drawing.Bitmap Image = BitmapTag.GetImage(ImagesList.SelectedIndex, DevILScaleType.None, 0, 0);
             if (Image != null) new ViewForm(Image, S.BackgrndColor).ShowDialog();
         }
 
@@ -397,14 +397,14 @@ namespace Bitmap_Extractor_H2
         /// </summary>
         public bool Extract(string SaveName, bool All)
         {
-            if (Tag == null) return false;
-            if (All) return Tag.SaveImageAll(SaveName, S.AlwaysOverwrite);
-            return ImagesList.SelectedIndex >= 0 && Tag.SaveImageSingle(SaveName, S.AlwaysOverwrite, ImagesList.SelectedIndex);
+            if (BitmapTag == null) return false;
+            if (All) return BitmapTag.SaveImageAll(SaveName, S.AlwaysOverwrite);
+            return ImagesList.SelectedIndex >= 0 && BitmapTag.SaveImageSingle(SaveName, S.AlwaysOverwrite, ImagesList.SelectedIndex);
         }
 
         private void ExtractWithDialog(bool All)
         {
-            if (Tag == null) { MessageBox.Show("No bitmap is open.", "Warning"); return; }
+            if (BitmapTag == null) { MessageBox.Show("No bitmap is open.", "Warning"); return; }
             string Ext = ExtTagType.Text.ToLower();
             SaveFileDialog SFD = new SaveFileDialog();
             SFD.Title = All ? "Extract all images as" : "Extract image as";

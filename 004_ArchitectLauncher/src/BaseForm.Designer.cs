@@ -64,6 +64,7 @@ namespace ArchitectLauncher
             this.packageHelpLink = new System.Windows.Forms.LinkLabel();
             this.ArchitectUtilitiesGroupBox = new System.Windows.Forms.GroupBox();
             this.Halo2Button = new System.Windows.Forms.Button();
+            this.H2ToolButton = new System.Windows.Forms.Button();
             this.SpecificTasksGroupBox.SuspendLayout();
             this.TasksTabs.SuspendLayout();
             this.LevelTab.SuspendLayout();
@@ -330,6 +331,7 @@ namespace ArchitectLauncher
             // 
             // ArchitectUtilitiesGroupBox
             // 
+            this.ArchitectUtilitiesGroupBox.Controls.Add(this.H2ToolButton);
             this.ArchitectUtilitiesGroupBox.Controls.Add(this.Halo2Button);
             this.ArchitectUtilitiesGroupBox.Controls.Add(this.GuerillaButton);
             this.ArchitectUtilitiesGroupBox.Controls.Add(this.SapienButton);
@@ -343,6 +345,13 @@ namespace ArchitectLauncher
             this.Halo2Button.Name = "Halo2Button";
             this.Halo2Button.UseVisualStyleBackColor = true;
             this.Halo2Button.Click += new System.EventHandler(this.LaunchHalo2);
+            // 
+            // H2ToolButton
+            // 
+            resources.ApplyResources(this.H2ToolButton, "H2ToolButton");
+            this.H2ToolButton.Name = "H2ToolButton";
+            this.H2ToolButton.UseVisualStyleBackColor = true;
+            this.H2ToolButton.Click += new System.EventHandler(this.LaunchH2ToolWindow);
             // 
             // BaseForm
             // 
@@ -404,6 +413,7 @@ namespace ArchitectLauncher
         private System.Windows.Forms.Button packageBrowse;
         private System.Windows.Forms.TextBox packageFilenameText;
         private System.Windows.Forms.Button Halo2Button;
+        private System.Windows.Forms.Button H2ToolButton;
         private System.Windows.Forms.TrackBar LightQualityBar;
         private System.Windows.Forms.Label LightLabelBetter;
         private System.Windows.Forms.Label LightLabelWorse;
