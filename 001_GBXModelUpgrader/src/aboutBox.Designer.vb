@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 NotInheritable Partial Class aboutBox
     Inherits System.Windows.Forms.Form
 
