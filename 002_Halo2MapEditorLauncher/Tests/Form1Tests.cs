@@ -14,13 +14,11 @@ namespace Halo_2_Map_Editor_Launcher.Tests
     public class Form1Tests : IDisposable
     {
         private const string SettingsKey = @"SOFTWARE\Microsoft\Microsoft Games\Halo 2\OBROTIA\Halo 2 Map Editor Launcher";
-        private readonly string Folder = Path.Combine(Path.GetTempPath(), "h2mel-" + Guid.NewGuid().ToString("N"));
         private readonly LauncherHarness H = new LauncherHarness();
         private Form1 Window;
 
         public Form1Tests()
         {
-            Directory.CreateDirectory(Folder);
             Registry.CurrentUser.DeleteSubKeyTree(SettingsKey, false);
             Window = Open();
         }
@@ -29,7 +27,6 @@ namespace Halo_2_Map_Editor_Launcher.Tests
         {
             Window.Close();
             H.Dispose();
-            Directory.Delete(Folder, true);
         }
 
         private static Form1 Open()
@@ -44,24 +41,11 @@ namespace Halo_2_Map_Editor_Launcher.Tests
             return LauncherHarness.Control<T>(Window, Name);
         }
 
-        private string Kit
-        {
-            get { return H.Stubs + "/kit/"; }
-        }
-
-        private string NewFile(string RelativePath, byte[] Content)
-        {
-            string Path = System.IO.Path.Combine(Folder, RelativePath);
-            Directory.CreateDirectory(System.IO.Path.GetDirectoryName(Path));
-            File.WriteAllBytes(Path, Content);
-            return Path;
-        }
-
         [Fact]
         public void FirstLoadWritesDefaultsAndTheNextLoadReadsTheChangesBack()
         {
             RegistryKey Key = Registry.CurrentUser.OpenSubKey(SettingsKey);
-            Assert.Equal(Kit, Key.GetValue("BrowseAss"));
+            Assert.Equal(H.Kit, Key.GetValue("BrowseAss"));
             Assert.Equal("False", Key.GetValue("CopyMapToCustom"));
             Assert.Equal("", Key.GetValue("Gravemind"));
 
@@ -80,7 +64,7 @@ namespace Halo_2_Map_Editor_Launcher.Tests
         [Fact]
         public void LevelCompileRunsTheChosenStepsWithTheLightQuality()
         {
-            string Ass = NewFile("data/scenarios/foo/structure/foo.ass", new byte[1]);
+            string Ass = H.NewFile("data/scenarios/foo/structure/foo.ass", new byte[1]);
             H.FileName = Ass;
             H.Click(Window, "levelbrowse_Click");
             Assert.Equal(Ass, Get<TextBox>("asstxt").Text);
@@ -88,10 +72,10 @@ namespace Halo_2_Map_Editor_Launcher.Tests
             Assert.Equal(Path.GetDirectoryName(Ass), Registry.CurrentUser.OpenSubKey(SettingsKey).GetValue("BrowseAss"));
 
             // The dialog on Windows gives a path with backslashes; MONO_IOMAP lets it stand here.
-            Get<TextBox>("asstxt").Text = Folder + @"\data\scenarios\foo\structure\foo.ass";
+            Get<TextBox>("asstxt").Text = H.Folder + @"\data\scenarios\foo\structure\foo.ass";
             Get<TrackBar>("lightquality").Value = 8;
-            string Structure = "cmd.exe /C " + Kit + "h2tool.exe structure-new-from-ass " + Folder + @"\data\scenarios\foo\structure\foo.ass yes";
-            string Light = Kit + "h2tool.exe lightmaps " + Folder + @"\tags\scenarios\foo\foo foo super";
+            string Structure = "cmd.exe /C " + H.Kit + "h2tool.exe structure-new-from-ass " + H.Folder + @"\data\scenarios\foo\structure\foo.ass yes";
+            string Light = H.Kit + "h2tool.exe lightmaps " + H.Folder + @"\tags\scenarios\foo\foo foo super";
             var Expected = new[] {
                 new[] { "compile", Structure + "&&pause" },
                 new[] { "light", "cmd.exe /C " + Light + "&&pause" },
@@ -108,38 +92,38 @@ namespace Halo_2_Map_Editor_Launcher.Tests
         [Fact]
         public void TextCompileTakesOnlyUnicodeFiles()
         {
-            H.FileName = NewFile("plain/strings.txt", Encoding.ASCII.GetBytes("hello"));
+            H.FileName = H.NewFile("plain/strings.txt", Encoding.ASCII.GetBytes("hello"));
             H.Click(Window, "textbrowse_Click");
             Assert.Equal("File Is Not Unicode", Get<TextBox>("textdoctxt").Text);
             Assert.False(Get<Button>("textfilecompile").Enabled);
 
-            H.FileName = NewFile("unicode/strings.txt", Encoding.Unicode.GetPreamble().Concat(Encoding.Unicode.GetBytes("hello")).ToArray());
+            H.FileName = H.NewFile("unicode/strings.txt", Encoding.Unicode.GetPreamble().Concat(Encoding.Unicode.GetBytes("hello")).ToArray());
             H.Click(Window, "textbrowse_Click");
             Assert.Equal(H.FileName, Get<TextBox>("textdoctxt").Text);
             Assert.True(Get<Button>("textfilecompile").Enabled);
             H.Click(Window, "textfilecompile_Click");
-            Assert.Equal(new[] { "cmd.exe /C " + Kit + "h2tool.exe new-strings " + Folder + "/unicode&&pause" }, H.Logged(1));
+            Assert.Equal(new[] { "cmd.exe /C " + H.Kit + "h2tool.exe new-strings " + H.Folder + "/unicode&&pause" }, H.Logged(1));
         }
 
         [Fact]
         public void BitmapCompileTakesTheImagesFolder()
         {
-            H.FileName = NewFile("data/art/rock.tif", new byte[1]);
+            H.FileName = H.NewFile("data/art/rock.tif", new byte[1]);
             H.Click(Window, "bitmapbrowse_Click");
             Assert.True(Get<Button>("bitmapcompile").Enabled);
             H.Click(Window, "bitmapcompile_Click");
-            Assert.Equal(new[] { "cmd.exe /C " + Kit + "h2tool.exe bitmaps " + Folder + "/data/art&&pause" }, H.Logged(1));
+            Assert.Equal(new[] { "cmd.exe /C " + H.Kit + "h2tool.exe bitmaps " + H.Folder + "/data/art&&pause" }, H.Logged(1));
         }
 
         [Fact]
         public void PackagingBuildsTheMapThenRenamesAndCopiesIt()
         {
-            H.FileName = NewFile("tags/scenarios/foo/foo.scenario", new byte[1]);
+            H.FileName = H.NewFile("tags/scenarios/foo/foo.scenario", new byte[1]);
             H.Click(Window, "scenariobrowse_Click");
             Assert.True(Get<Button>("scenariocompile").Enabled);
-            Get<TextBox>("scenariotxt").Text = Folder + @"\tags\scenarios\foo\foo.scenario";
-            string Build = "cmd.exe /C " + Kit + "h2tool.exe build-cache-file " + Folder + @"\tags\scenarios\foo\foo";
-            string Maps = Folder.ToLowerInvariant() + @"\maps\";
+            Get<TextBox>("scenariotxt").Text = H.Folder + @"\tags\scenarios\foo\foo.scenario";
+            string Build = "cmd.exe /C " + H.Kit + "h2tool.exe build-cache-file " + H.Folder + @"\tags\scenarios\foo\foo";
+            string Maps = H.Folder.ToLowerInvariant() + @"\maps\";
 
             H.Click(Window, "scenariocompile_Click");
             Assert.Equal(LauncherHarness.AsLogged(Build + "&&pause"), H.Logged(1));

@@ -12,13 +12,14 @@ namespace LauncherTests
     /// <summary>
     /// Drives a launcher window as a user would: calls its handlers, answers the file dialogs they
     /// open with FileName (Cancel when null), closes message boxes (noting their text), and reads
-    /// the command lines the stand-ins in stubs/ logged.
+    /// the command lines the stand-ins in stubs/ logged. Folder is a new folder for the test's files.
     /// </summary>
     public sealed class LauncherHarness : IDisposable
     {
         public string FileName;
         public readonly List<string> Messages = new List<string>();
         public readonly string Stubs;
+        public readonly string Folder = Path.Combine(Path.GetTempPath(), "launcher-" + Guid.NewGuid().ToString("N"));
         private readonly string Log;
         private readonly System.Windows.Forms.Timer Ticker = new System.Windows.Forms.Timer { Interval = 100 };
 
@@ -28,6 +29,7 @@ namespace LauncherTests
             Stubs = Path.GetFullPath(Path.Combine(kit, ".."));
             Log = Path.Combine(Stubs, "launched.log");
             File.Delete(Log);
+            Directory.CreateDirectory(Folder);
             Ticker.Tick += (s, e) => Answer();
             Ticker.Start();
         }
@@ -58,6 +60,22 @@ namespace LauncherTests
                     Buttons.First(B => B.Text == "Cancel").PerformClick();
                 }
             }
+        }
+
+        /// <summary>
+        /// The kit folder that tools_directory names.
+        /// </summary>
+        public string Kit
+        {
+            get { return Stubs + "/kit/"; }
+        }
+
+        public string NewFile(string RelativePath, byte[] Content)
+        {
+            string FilePath = Path.Combine(Folder, RelativePath);
+            Directory.CreateDirectory(Path.GetDirectoryName(FilePath));
+            File.WriteAllBytes(FilePath, Content);
+            return FilePath;
         }
 
         public void Click(Form Window, string Handler)
@@ -96,6 +114,7 @@ namespace LauncherTests
         public void Dispose()
         {
             Ticker.Dispose();
+            Directory.Delete(Folder, true);
         }
     }
 }

@@ -15,13 +15,11 @@ namespace ArchitectLauncher.Tests
     public class BaseFormTests : IDisposable
     {
         private const string BrowseKey = @"SOFTWARE\DrateLin\Architect Launcher";
-        private readonly string Folder = Path.Combine(Path.GetTempPath(), "al-" + Guid.NewGuid().ToString("N"));
         private readonly LauncherHarness H = new LauncherHarness();
         private BaseForm Window;
 
         public BaseFormTests()
         {
-            Directory.CreateDirectory(Folder);
             Registry.CurrentUser.DeleteSubKeyTree(BrowseKey, false);
             Window = Open();
         }
@@ -30,7 +28,6 @@ namespace ArchitectLauncher.Tests
         {
             Window.Close();
             H.Dispose();
-            Directory.Delete(Folder, true);
         }
 
         private static BaseForm Open()
@@ -43,19 +40,6 @@ namespace ArchitectLauncher.Tests
         private T Get<T>(string Name)
         {
             return LauncherHarness.Control<T>(Window, Name);
-        }
-
-        private string Kit
-        {
-            get { return H.Stubs + "/kit/"; }
-        }
-
-        private string NewFile(string RelativePath, byte[] Content)
-        {
-            string Path = System.IO.Path.Combine(Folder, RelativePath);
-            Directory.CreateDirectory(System.IO.Path.GetDirectoryName(Path));
-            File.WriteAllBytes(Path, Content);
-            return Path;
         }
 
         [Fact]
@@ -81,22 +65,22 @@ namespace ArchitectLauncher.Tests
         {
             foreach (string Handler in new[] { "LaunchSapien", "LaunchGuerilla", "LaunchHalo2", "LaunchH2ToolWindow" })
                 H.Click(Window, Handler);
-            Assert.Equal(LauncherHarness.AsLogged("cmd.exe /k cd " + Kit + "&&h2tool.exe", "h2guerilla.exe", "h2sapien.exe", "halo2.exe"),
+            Assert.Equal(LauncherHarness.AsLogged("cmd.exe /k cd " + H.Kit + "&&h2tool.exe", "h2guerilla.exe", "h2sapien.exe", "halo2.exe"),
                 H.Logged(4).OrderBy(L => L, StringComparer.Ordinal));
         }
 
         [Fact]
         public void LevelCompileRunsTheChosenStepsWithTheLightQuality()
         {
-            H.FileName = NewFile("Data/scenarios/foo/structure/Foo.ass", new byte[1]);
+            H.FileName = H.NewFile("Data/scenarios/foo/structure/Foo.ass", new byte[1]);
             H.Click(Window, "level_Browse");
             Assert.True(Get<Button>("levelCompileButton").Enabled);
             // The dialog on Windows gives a path with backslashes; MONO_IOMAP lets it stand here.
-            typeof(BaseForm).GetField("pathAssFile", BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, Folder + @"\data\scenarios\foo\structure\foo.ass");
+            typeof(BaseForm).GetField("pathAssFile", BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, H.Folder + @"\data\scenarios\foo\structure\foo.ass");
             Get<TrackBar>("LightQualityBar").Value = 3;
 
-            string Structure = "\"" + Kit + "\\h2tool.exe\" structure-new-from-ass \"" + Folder + @"\data\scenarios\foo\structure\foo.ass"" yes";
-            string Light = "\"" + Kit + "\\h2tool.exe\" lightmaps \"" + Folder + @"\tags\scenarios\foo\foo"" foo draft_medium";
+            string Structure = "\"" + H.Kit + "\\h2tool.exe\" structure-new-from-ass \"" + H.Folder + @"\data\scenarios\foo\structure\foo.ass"" yes";
+            string Light = "\"" + H.Kit + "\\h2tool.exe\" lightmaps \"" + H.Folder + @"\tags\scenarios\foo\foo"" foo draft_medium";
             foreach (var Mode in new[] {
                 new[] { "radioCompileOnly", Structure },
                 new[] { "radioLightOnly", Light },
@@ -110,28 +94,28 @@ namespace ArchitectLauncher.Tests
         [Fact]
         public void TextBitmapAndPackageCommands()
         {
-            H.FileName = NewFile("plain/strings.txt", Encoding.ASCII.GetBytes("hello"));
+            H.FileName = H.NewFile("plain/strings.txt", Encoding.ASCII.GetBytes("hello"));
             H.Click(Window, "text_Browse");
             Assert.Equal("File Is Not Unicode", Get<TextBox>("TextFilenameText").Text);
             Assert.False(Get<Button>("textCompileButton").Enabled);
-            H.FileName = NewFile("unicode/strings.txt", Encoding.Unicode.GetPreamble().Concat(Encoding.Unicode.GetBytes("hi")).ToArray());
+            H.FileName = H.NewFile("unicode/strings.txt", Encoding.Unicode.GetPreamble().Concat(Encoding.Unicode.GetBytes("hi")).ToArray());
             H.Click(Window, "text_Browse");
             Assert.True(Get<Button>("textCompileButton").Enabled);
             H.Click(Window, "text_Compile");
-            Assert.Equal(LauncherHarness.AsLogged("cmd.exe /C " + Kit + "\\h2tool.exe new-strings " + Folder.ToLowerInvariant() + "/unicode&&pause"), H.Logged(1));
+            Assert.Equal(LauncherHarness.AsLogged("cmd.exe /C " + H.Kit + "\\h2tool.exe new-strings " + H.Folder.ToLowerInvariant() + "/unicode&&pause"), H.Logged(1));
 
-            H.FileName = NewFile("data/art/rock.tif", new byte[1]);
+            H.FileName = H.NewFile("data/art/rock.tif", new byte[1]);
             H.Click(Window, "bitmap_Browse");
             H.Click(Window, "bitmap_Compile");
-            Assert.Equal(LauncherHarness.AsLogged("cmd.exe /C " + Kit + "\\h2tool.exe bitmaps " + Folder.ToLowerInvariant() + "/data/art&&pause"), H.Logged(1));
+            Assert.Equal(LauncherHarness.AsLogged("cmd.exe /C " + H.Kit + "\\h2tool.exe bitmaps " + H.Folder.ToLowerInvariant() + "/data/art&&pause"), H.Logged(1));
 
-            H.FileName = NewFile("tags/scenarios/foo/foo.scenario", new byte[1]);
+            H.FileName = H.NewFile("tags/scenarios/foo/foo.scenario", new byte[1]);
             H.Click(Window, "package_Browse");
-            typeof(BaseForm).GetField("pathMapFile", BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, Folder.ToLowerInvariant() + @"\tags\scenarios\foo\foo.scenario");
-            string Build = "cmd.exe /C " + Kit + "\\h2tool.exe build-cache-file " + Folder.ToLowerInvariant() + @"\tags\scenarios\foo\foo";
+            typeof(BaseForm).GetField("pathMapFile", BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, H.Folder.ToLowerInvariant() + @"\tags\scenarios\foo\foo.scenario");
+            string Build = "cmd.exe /C " + H.Kit + "\\h2tool.exe build-cache-file " + H.Folder.ToLowerInvariant() + @"\tags\scenarios\foo\foo";
             string Custom = Environment.GetFolderPath(Environment.SpecialFolder.Personal) + @"\My Games\Halo 2\Maps";
             H.Click(Window, "package_Compile");
-            Assert.Equal(LauncherHarness.AsLogged(Build + "&&copy " + Folder.ToLowerInvariant() + @"\maps\foo.map " + Custom + "&&pause"), H.Logged(1));
+            Assert.Equal(LauncherHarness.AsLogged(Build + "&&copy " + H.Folder.ToLowerInvariant() + @"\maps\foo.map " + Custom + "&&pause"), H.Logged(1));
             Get<CheckBox>("CopyPackageCheckbox").Checked = false;
             H.Click(Window, "package_Compile");
             Assert.Equal(LauncherHarness.AsLogged(Build + "&&pause"), H.Logged(1));
@@ -142,16 +126,16 @@ namespace ArchitectLauncher.Tests
         {
             foreach (string Handler in new[] { "level_Help", "text_Help", "bitmap_Help", "package_Help" })
                 H.Click(Window, Handler);
-            string Chm = "hh.exe " + Kit + "\\Halo 2 Map Editor.chm::/";
+            string Chm = "hh.exe " + H.Kit + "\\Halo 2 Map Editor.chm::/";
             Assert.Equal(LauncherHarness.AsLogged(Chm + "BuildingCacheFiles.html", Chm + "CreatingUnicodeStrings.html", Chm + "ImportBitmaps.html", Chm + "ImportStructure.html"),
                 H.Logged(4).OrderBy(L => L, StringComparer.Ordinal));
 
             RegistryKey Key = Registry.CurrentUser.OpenSubKey(BrowseKey);
-            Assert.Equal(Kit, Key.GetValue("level_browseLocation"));
-            H.FileName = NewFile("data/art/rock.tif", new byte[1]);
+            Assert.Equal(H.Kit, Key.GetValue("level_browseLocation"));
+            H.FileName = H.NewFile("data/art/rock.tif", new byte[1]);
             H.Click(Window, "bitmap_Browse");
-            Assert.Equal(Folder + "/data/art", Registry.CurrentUser.OpenSubKey(BrowseKey).GetValue("bitmap_browseLocation"));
-            Assert.Equal(Kit, Registry.CurrentUser.OpenSubKey(BrowseKey).GetValue("level_browseLocation"));
+            Assert.Equal(H.Folder + "/data/art", Registry.CurrentUser.OpenSubKey(BrowseKey).GetValue("bitmap_browseLocation"));
+            Assert.Equal(H.Kit, Registry.CurrentUser.OpenSubKey(BrowseKey).GetValue("level_browseLocation"));
         }
     }
 }
