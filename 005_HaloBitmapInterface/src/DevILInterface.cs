@@ -167,9 +167,8 @@ namespace DevILInterface
         /// </summary>
         public Bitmap DevILLoad(byte[] Data, DevILImageFormat Format, DevILScaleType Scale_Type, DevILScaleFilter Filter, int Width, int Height)
         {
-            int image = BindNewImage();
+            int image = LoadNewImage(Data, Format);
             try {
-                if(!Il.ilLoadL((int)Format, Data, Data.Length)) throw new Exception("DevIL could not read the image (error 0x" + Il.ilGetError().ToString("X") + ").");
                 Il.ilConvertImage(Il.IL_BGRA, Il.IL_UNSIGNED_BYTE);
 
                 int w = Il.ilGetInteger(Il.IL_IMAGE_WIDTH);
@@ -204,10 +203,8 @@ namespace DevILInterface
             if(File.Exists(FileName) && !OverWrite) throw new IOException("The file " + FileName + " already exists.");
             Directory.CreateDirectory(Path.GetDirectoryName(Path.GetFullPath(FileName)));
 
-            int image = BindNewImage();
+            int image = LoadNewImage(Data, Format);
             try {
-                if(!Il.ilLoadL((int)Format, Data, Data.Length)) throw new Exception("DevIL could not read the image (error 0x" + Il.ilGetError().ToString("X") + ").");
-                Il.ilEnable(Il.IL_FILE_OVERWRITE);
                 if(!Il.ilSaveImage(FileName)) throw new Exception("DevIL could not save " + FileName + " (error 0x" + Il.ilGetError().ToString("X") + ").");
             }
             finally {
@@ -215,7 +212,10 @@ namespace DevILInterface
             }
         }
 
-        private static int BindNewImage()
+        /// <summary>
+        /// Decodes Data into a new DevIL image and binds it; the caller deletes it.
+        /// </summary>
+        private static int LoadNewImage(byte[] Data, DevILImageFormat Format)
         {
             if(!Initialized) {
                 Il.ilInit();
@@ -223,11 +223,18 @@ namespace DevILInterface
                 // Rows are kept top first, as System.Drawing stores them.
                 Il.ilEnable(Il.IL_ORIGIN_SET);
                 Il.ilOriginFunc(Il.IL_ORIGIN_UPPER_LEFT);
+                // SaveBitmap decides about existing files itself.
+                Il.ilEnable(Il.IL_FILE_OVERWRITE);
                 Initialized = true;
             }
             int image;
             Il.ilGenImages(1, out image);
             Il.ilBindImage(image);
+            if(!Il.ilLoadL((int)Format, Data, Data.Length)) {
+                int error = Il.ilGetError();
+                Il.ilDeleteImages(1, ref image);
+                throw new Exception("DevIL could not read the image (error 0x" + error.ToString("X") + ").");
+            }
             return image;
         }
     }
