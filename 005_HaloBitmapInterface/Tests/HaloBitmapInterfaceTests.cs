@@ -1,4 +1,5 @@
 using System;
+using System.Linq;
 using System.Drawing;
 using System.IO;
 using System.Windows.Forms;
@@ -72,22 +73,26 @@ namespace HaloBitmapInterface.Tests
             Assert.Equal(new Size(2, 1), fitted.Size);
         }
 
-        [Fact]
-        public void SaveImageAllNumbersTheImagesAndOverwritesOnlyWhenTold()
+        [Theory]
+        [InlineData(false)]
+        [InlineData(true)]
+        public void SaveImageAllNumbersTheImagesAndOverwritesOnlyWhenTold(bool Halo2)
         {
-            var HBI = new HaloBitmapInterface(TwoImageTag(false), 0);
-            string saveName = Path.Combine(Folder, "out.png");
+            var HBI = new HaloBitmapInterface(TwoImageTag(Halo2), 0);
+            string dotted = Directory.CreateDirectory(Path.Combine(Folder, "my.folder")).FullName;
+            string saveName = Path.Combine(dotted, "out.png");
 
             Assert.True(HBI.SaveImageAll(saveName, false));
             using (var first = new Bitmap(saveName))
                 Assert.Equal(Color.FromArgb(255, 30, 20, 7), first.GetPixel(3, 1));
-            using (var second = new Bitmap(Path.Combine(Folder, "out_1.png")))
+            using (var second = new Bitmap(Path.Combine(dotted, "out_1.png")))
                 Assert.Equal(new Size(2, 2), second.Size);
 
             Assert.False(HBI.SaveImageAll(saveName, false));
             Assert.True(HBI.SaveImageAll(saveName, true));
-            Assert.True(HBI.SaveImageSingle(Path.Combine(Folder, "one.tga"), false, 1));
-            Assert.True(File.Exists(Path.Combine(Folder, "one_1.tga")));
+            Assert.True(HBI.SaveImageSingle(Path.Combine(dotted, "one.tga"), false, 1));
+            Assert.True(File.Exists(Path.Combine(dotted, "one_1.tga")));
+            Assert.Equal(new[] { "one_1.tga", "out.png", "out_1.png" }, Array.ConvertAll(Directory.GetFiles(dotted), Path.GetFileName).OrderBy(f => f, StringComparer.Ordinal));
         }
 
         [Fact]

@@ -353,10 +353,7 @@ namespace HaloBitmapInterface
                             FileModified = SaveName;
 
                             if(a != 0) {
-                                // Replace acts on every dot, so "a.b.dds" becomes "a_1.b_1.dds". A
-                                // name without a dot gets no suffix, so every image targets the
-                                // same path.
-                                FileModified = SaveName.Replace(".", "_" + a.ToString() + ".");
+                                FileModified = SaveName.Insert(SaveName.Length - Path.GetExtension(SaveName).Length, "_" + a.ToString());
                             }
 
                             DIL.SaveBitmap(FileModified, DDSFile, DevILImageFormat.DDS, OverWrite);
@@ -388,7 +385,7 @@ namespace HaloBitmapInterface
                             FileModified = SaveName;
 
                             if(a != 0) {
-                                FileModified = SaveName.Replace(".", "_" + a.ToString() + ".");
+                                FileModified = SaveName.Insert(SaveName.Length - Path.GetExtension(SaveName).Length, "_" + a.ToString());
                             }
 
                             DIL.SaveBitmap(FileModified, DDSFile, DevILImageFormat.DDS, OverWrite);
@@ -409,8 +406,8 @@ namespace HaloBitmapInterface
 
         /// <summary>
         /// Saves one image using the same naming rule as SaveImageAll: index 0 keeps SaveName, and
-        /// any other index inserts "_n" before each dot. On failure, including an out-of-range
-        /// BitmapNumber, it logs and returns false.
+        /// any other index inserts "_n" before the file name's extension. On failure, including an
+        /// out-of-range BitmapNumber, it logs and returns false.
         /// </summary>
         public bool SaveImageSingle(string SaveName, bool OverWrite, int BitmapNumber)
         {
@@ -450,7 +447,7 @@ namespace HaloBitmapInterface
                             FileModified = SaveName;
 
                             if(BitmapNumber != 0) {
-                                FileModified = SaveName.Replace(".", "_" + BitmapNumber.ToString() + ".");
+                                FileModified = SaveName.Insert(SaveName.Length - Path.GetExtension(SaveName).Length, "_" + BitmapNumber.ToString());
                             }
 
                             DIL.SaveBitmap(FileModified, DDSFile, DevILImageFormat.DDS, OverWrite);
@@ -477,7 +474,7 @@ namespace HaloBitmapInterface
                             FileModified = SaveName;
 
                             if(BitmapNumber != 0) {
-                                FileModified = SaveName.Replace(".", "_" + BitmapNumber.ToString() + ".");
+                                FileModified = SaveName.Insert(SaveName.Length - Path.GetExtension(SaveName).Length, "_" + BitmapNumber.ToString());
                             }
 
                             DIL.SaveBitmap(FileModified, DDSFile, DevILImageFormat.DDS, OverWrite);
