@@ -36,9 +36,10 @@ namespace Bitmap_Extractor_H2
         public readonly string ConfigFile = Application.StartupPath + "\\BEH2.cfg";
         public Settings S;
         /// <summary>
-        /// The open tag; null until a tag has loaded without error.
+        /// The open tag (a HaloBitmapInterface); null until a tag has loaded without error. Held as
+        /// object so that loading this form needs no HaloBitmapInterface.dll, which Program checks for.
         /// </summary>
-        public HaloBitmapInterface.HaloBitmapInterface BitmapTag;
+        public object BitmapTag;
 
         public MainForm()
         {
@@ -367,13 +368,13 @@ namespace Bitmap_Extractor_H2
         void ImagesList_SelectedIndexChanged(object sender, EventArgs e)
         {
             if (BitmapTag == null || ImagesList.SelectedIndex < 0) return;
-            PreviewBox.Image = BitmapTag.GetImage(ImagesList.SelectedIndex, DevILScaleType.Fit, PreviewBox.Width - 2, PreviewBox.Height - 2) ?? Resources.Error;
+            PreviewBox.Image = ((HaloBitmapInterface.HaloBitmapInterface)BitmapTag).GetImage(ImagesList.SelectedIndex, DevILScaleType.Fit, PreviewBox.Width - 2, PreviewBox.Height - 2) ?? Resources.Error;
         }
 
         void ViewBtn_Click(object sender, EventArgs e)
         {
             if (BitmapTag == null || ImagesList.SelectedIndex < 0) return;
-            System.Drawing.Bitmap Image = BitmapTag.GetImage(ImagesList.SelectedIndex, DevILScaleType.None, 0, 0);
+            System.Drawing.Bitmap Image = ((HaloBitmapInterface.HaloBitmapInterface)BitmapTag).GetImage(ImagesList.SelectedIndex, DevILScaleType.None, 0, 0);
             if (Image != null) new ViewForm(Image, S.BackgrndColor).ShowDialog();
         }
 
@@ -397,9 +398,10 @@ namespace Bitmap_Extractor_H2
         /// </summary>
         public bool Extract(string SaveName, bool All)
         {
-            if (BitmapTag == null) return false;
-            if (All) return BitmapTag.SaveImageAll(SaveName, S.AlwaysOverwrite);
-            return ImagesList.SelectedIndex >= 0 && BitmapTag.SaveImageSingle(SaveName, S.AlwaysOverwrite, ImagesList.SelectedIndex);
+            var T = (HaloBitmapInterface.HaloBitmapInterface)BitmapTag;
+            if (T == null) return false;
+            if (All) return T.SaveImageAll(SaveName, S.AlwaysOverwrite);
+            return ImagesList.SelectedIndex >= 0 && T.SaveImageSingle(SaveName, S.AlwaysOverwrite, ImagesList.SelectedIndex);
         }
 
         private void ExtractWithDialog(bool All)
