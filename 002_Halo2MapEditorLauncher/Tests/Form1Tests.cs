@@ -64,6 +64,10 @@ namespace Halo_2_Map_Editor_Launcher.Tests
         [Fact]
         public void LevelCompileRunsTheChosenStepsWithTheLightQuality()
         {
+            string StartLabel = Get<Label>("quality").Text;
+            H.Click(Window, "trackBar1_Scroll");
+            Assert.Equal(StartLabel, Get<Label>("quality").Text);
+
             string Ass = H.NewFile("data/scenarios/foo/structure/foo.ass", new byte[1]);
             H.FileName = Ass;
             H.Click(Window, "levelbrowse_Click");

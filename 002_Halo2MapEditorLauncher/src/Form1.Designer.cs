@@ -451,7 +451,7 @@ namespace Halo_2_Map_Editor_Launcher
             this.lightquality.Name = "lightquality";
             this.lightquality.Size = new System.Drawing.Size(312, 63);
             this.lightquality.TabIndex = 9;
-            this.lightquality.Value = 6;
+            this.lightquality.Value = 5;
             this.lightquality.Scroll += new System.EventHandler(this.trackBar1_Scroll);
             // 
             // panel19

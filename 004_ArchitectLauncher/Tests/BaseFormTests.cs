@@ -48,6 +48,10 @@ namespace ArchitectLauncher.Tests
             foreach (PropertyInfo Message in typeof(BaseForm).Assembly.GetType("ArchitectLauncher.AdditionalMessages").GetProperties(BindingFlags.NonPublic | BindingFlags.Static).Where(P => P.PropertyType == typeof(string)))
                 Assert.False(string.IsNullOrEmpty((string)Message.GetValue(null)), Message.Name);
 
+            // Nothing to compile is chosen yet, and Compile Only runs no lightmaps.
+            foreach (string Name in new[] { "levelCompileButton", "textCompileButton", "bitmapCompileButton", "packageCompileButton", "LightQualityBox" })
+                Assert.False(Get<Control>(Name).Enabled, Name);
+
             var Bar = Get<TrackBar>("LightQualityBar");
             var Label = Get<Label>("LightQualityText");
             Assert.Equal("Low", Label.Text);
@@ -86,6 +90,8 @@ namespace ArchitectLauncher.Tests
                 new[] { "radioLightOnly", Light },
                 new[] { "radioCompileAndLight", Structure + "&&" + Light } }) {
                 Get<RadioButton>(Mode[0]).Checked = true;
+                H.Click(Window, "level_radioToggleLightGroup");
+                Assert.Equal(Mode[0] != "radioCompileOnly", Get<GroupBox>("LightQualityBox").Enabled);
                 H.Click(Window, "level_Compile");
                 Assert.Equal(LauncherHarness.AsLogged(("cmd.exe /C " + Mode[1] + "&&pause").Replace("\"", "")), H.Logged(1));
             }
