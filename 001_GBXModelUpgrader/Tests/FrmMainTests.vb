@@ -63,11 +63,18 @@ Public Class FrmMainTests
 		Assert.Equal("geometry_1\part_2 (glass)", window.selectedGeometryText.Text)
 		window.materialList.SelectedIndex = 0
 		Assert.Equal("metal", window.shaderNameText.Text)
+		' A zero-terminated string reads whole.
+		ByteArray = {97, 98, 99, 0}
+		Assert.Equal("abc", LoadString(0))
 	End Sub
 
 	<Fact>
 	Public Sub UpgradeWritesTheSameModelAsARenderModel()
 		window.readModel(source)
+		' Cancelling the save dialog picks no target.
+		WindowHelper.Closing(Sub() window.Button1.PerformClick())
+		Assert.Equal("", window.targetPath.Text)
+		Assert.False(window.Command1.Enabled)
 		Dim m As RenderModelFile = Upgrade()
 
 		Assert.Equal("edom", m.TagClass)
@@ -94,6 +101,8 @@ Public Class FrmMainTests
 		window.Button3.PerformClick()
 
 		Assert.Equal("2) shaders\crystal", window.materialList.Items(1))
+		' The rebuilt list has nothing selected, so Apply is off until a material is picked again.
+		Assert.False(window.Button3.Enabled)
 		Assert.Equal({"dahs", "dahs", "shaders\metal", "shaders\crystal"}, Upgrade().Materials)
 	End Sub
 

@@ -190,7 +190,7 @@ Module Module1
     End Function
 
     Private Function BinToDec(ByVal num As String) As String
-        Dim dBNum As String, bNum As String, dec As String, dNum As Long, q As Integer, i
+        Dim dBNum As String, bNum As String, dec As String, dNum As Double, q As Integer, i
         dBNum = num
         Dim pos As Integer
         pos = InStr(1, dBNum, ".")
@@ -449,7 +449,7 @@ Module Module1
             End If
         Loop
 
-        LoadString = Left(tempStr, j - 1)
+        LoadString = Left(tempStr, j)
 
     End Function
     Public Function SetLong(ByVal value As Integer, ByRef bytes() As Byte, ByRef offset As Double)

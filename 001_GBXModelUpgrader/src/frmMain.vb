@@ -52,7 +52,7 @@ Friend Class frmMain
             .DefaultExt = ".render_model"
             .FileName = gbxmodel1.name & ".render_model"
             .InitialDirectory = My.Settings.DefaultH2EKPath & "\tags\"
-            .ShowDialog()
+            If .ShowDialog() <> DialogResult.OK Then Exit Sub
             If Len(.FileName) = 0 Then Exit Sub
             renPath = .FileName
         End With
@@ -90,6 +90,7 @@ Friend Class frmMain
 		' The list is rebuilt so the entry shows the new path, numbered from 1 while the shader
 		' index stays 0-based; rebuilding leaves nothing selected.
 		materialList.Items.Clear()
+		Button3.Enabled = False
 		For c = 0 To gbxmodel1.shaderCount - 1
 			materialList.Items.Add(CStr(c + 1) & ") " & gbxmodel1.shaders(c).path)
 		Next 
@@ -486,6 +487,7 @@ Friend Class frmMain
 			nodeList.Items.Add(gbxmodel1.nodes(a).name)
 		Next
 		materialList.Items.Clear()
+		Button3.Enabled = False
 		For a = 0 To shaderCount - 1
 			materialList.Items.Add(CStr(a + 1) & ") " & gbxmodel1.shaders(a).path)
 		Next
