@@ -26,7 +26,9 @@ namespace HaloBitmapInterface.Tests
         private string TwoImageTag(bool Halo2)
         {
             string file = Path.Combine(Folder, "two.bitmap");
-            TagWriter.Write(file, Halo2, TagWriter.Argb(4, 2), TagWriter.Argb(2, 2));
+            var second = TagWriter.Argb(2, 2);
+            second.Flags = 2 | 8;
+            TagWriter.Write(file, Halo2, TagWriter.Argb(4, 2), second);
             return file;
         }
 
@@ -47,6 +49,7 @@ namespace HaloBitmapInterface.Tests
             Assert.Equal(2, images.Count);
             Assert.Equal(new long[] { 4, 2, 0, 32 }, images[0]);
             Assert.Equal(new long[] { 2, 2, 32, 16 }, images[1]);
+            Assert.Equal("Compressed, Swizzled", Halo2 ? HBI.Halo2Bitmap.Bitmaps[1].Bitmap_Flags.ToString() : HBI.Halo1Bitmap.Bitmaps[1].Bitmap_Flags.ToString());
         }
 
         [Fact]
@@ -93,6 +96,15 @@ namespace HaloBitmapInterface.Tests
             Assert.True(HBI.SaveImageSingle(Path.Combine(dotted, "one.tga"), false, 1));
             Assert.True(File.Exists(Path.Combine(dotted, "one_1.tga")));
             Assert.Equal(new[] { "one_1.tga", "out.png", "out_1.png" }, Array.ConvertAll(Directory.GetFiles(dotted), Path.GetFileName).OrderBy(f => f, StringComparer.Ordinal));
+
+            // A DDS file gets the base image alone: its header's mip map count (offset 28) stays under 2.
+            var mipped = TagWriter.Argb(4, 4);
+            mipped.Mips = 1;
+            mipped.Pixels = mipped.Pixels.Concat(TagWriter.Argb(2, 2).Pixels).ToArray();
+            string mipTag = Path.Combine(Folder, "mipped.bitmap"), dds = Path.Combine(Folder, "mipped.dds");
+            TagWriter.Write(mipTag, Halo2, mipped);
+            Assert.True(new HaloBitmapInterface(mipTag, 0).SaveImageSingle(dds, false, 0));
+            Assert.True(BitConverter.ToInt32(File.ReadAllBytes(dds), 28) < 2);
         }
 
         [Fact]
@@ -106,8 +118,16 @@ namespace HaloBitmapInterface.Tests
             File.WriteAllBytes(tooShort, new System.Collections.Generic.List<byte>(File.ReadAllBytes(tooShort)).GetRange(0, 150).ToArray());
             string noImages = Path.Combine(Folder, "empty.bitmap");
             TagWriter.Write(noImages, true);
+            // An image count of -1 (FF FF FF FF in either byte order) at 96 bytes into the header.
+            string negative1 = Path.Combine(Folder, "negative1.bitmap"), negative2 = Path.Combine(Folder, "negative2.bitmap");
+            foreach (string file in new[] { negative1, negative2 }) {
+                TagWriter.Write(file, file == negative2, TagWriter.Argb(2, 2));
+                byte[] bytes = File.ReadAllBytes(file);
+                for (int i = 0; i < 4; i++) bytes[(file == negative2 ? 80 : 0x60) + 96 + i] = 0xFF;
+                File.WriteAllBytes(file, bytes);
+            }
 
-            foreach (string file in new[] { Path.Combine(Folder, "missing.bitmap"), unknown, tooShort, noImages })
+            foreach (string file in new[] { Path.Combine(Folder, "missing.bitmap"), unknown, tooShort, noImages, negative1, negative2 })
                 Assert.True(new HaloBitmapInterface(file, 0).ErrorFlag, file);
 
             string log = File.ReadAllText(DebugFile);

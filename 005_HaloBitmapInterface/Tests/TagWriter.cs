@@ -11,7 +11,7 @@ namespace HaloBitmapInterface.Tests
     /// </summary>
     public class TagImage
     {
-        public int Width, Height, Format;
+        public int Width, Height, Format, Flags, Mips;
         public byte[] Pixels;
     }
 
@@ -48,8 +48,8 @@ namespace HaloBitmapInterface.Tests
             foreach (var I in Images) {
                 foreach (char c in "bitm") data.Add((byte)c);
                 put(I.Width, 2); put(I.Height, 2); put(1, 2);
-                put(0, 2); put(I.Format, 2); put(0, 2);   // 2D texture, pixel format, flags
-                put(0, 2); put(0, 2); put(0, 2);          // registration point, no mip maps
+                put(0, 2); put(I.Format, 2); put(I.Flags, 2);   // 2D texture, pixel format, flags
+                put(0, 2); put(0, 2); put(I.Mips, 2);     // registration point, mip maps
                 pad(2);
                 put(offset, 4);
                 pad(88);

@@ -95,6 +95,7 @@ namespace HaloBitmapInterface
                 EW = new HBIErrorWriter();
                 E = new Exception("File is corrupt.");
                 EW.WriteError(E, FileName);
+                ER.Close();
                 return HaloVersion.FileError;
             }
 
@@ -117,6 +118,7 @@ namespace HaloBitmapInterface
                     EW = new HBIErrorWriter();
                     E = new Exception("Unknown file type.");
                     EW.WriteError(E, FileName);
+                    ER.Close();
                     return HaloVersion.Unknown;
             }            
         }
@@ -200,6 +202,7 @@ namespace HaloBitmapInterface
                 HBIErrorWriter EW = new HBIErrorWriter();
                 Exception E = new Exception("No bitmaps to extract.");
                 EW.WriteError(E, FileOpen);
+                ER.Close();
                 return;
             }
 
@@ -296,6 +299,7 @@ namespace HaloBitmapInterface
                 ER.Close();
             }
             catch(Exception E) {
+                ER.Close();
                 HBIErrorWriter EW = new HBIErrorWriter();
                 EW.WriteError(E, FileOpen);
                 return null;
@@ -319,11 +323,11 @@ namespace HaloBitmapInterface
 
             DevILInterface.DevILInterface DIL = new DevILInterface.DevILInterface();
 
-            EndianReader ER;
+            EndianReader ER = null;
 
             bool UseMips = false;
 
-            if(Path.GetExtension(SaveName) != "dds") UseMips = true;
+            if(Path.GetExtension(SaveName) != ".dds") UseMips = true;
 
             try {
                 switch(Version) {
@@ -398,6 +402,7 @@ namespace HaloBitmapInterface
                 return true;
             }
             catch(Exception E) {
+                ER?.Close();
                 HBIErrorWriter EW = new HBIErrorWriter();
                 EW.WriteError(E, FileOpen);
                 return false;
@@ -421,7 +426,7 @@ namespace HaloBitmapInterface
 
             bool UseMips = false;
 
-            if(Path.GetExtension(SaveName) != "dds") UseMips = true;
+            if(Path.GetExtension(SaveName) != ".dds") UseMips = true;
 
             try {
                 switch(Version) {

@@ -162,7 +162,7 @@ namespace HaloBitmapInterface.Halo1
             }
 
             // Checked only after the full parse, so a tag with no images is rejected last.
-            if(Bitmaps_Count == 0) return false;
+            if(Bitmaps_Count <= 0) return false;
 
             return true;
         }
@@ -236,24 +236,24 @@ namespace HaloBitmapInterface.Halo1
         [Flags]
         public enum BitmapMoreFlags : short
         {
-            None,
-            Delete_From_Cache_File,
-            Bitmap_Create_Attempted,
-            Null
+            None = 0,
+            Delete_From_Cache_File = 1,
+            Bitmap_Create_Attempted = 2,
+            Null = 4
         }
 
         [Flags]
         public enum BitmapFlags : short
         {
-            None,
-            Power_Of_Two,
-            Compressed,
-            Palettized,
-            Swizzled,
-            Linear,
-            V16U16,
-            MIP_Map_Debug_Level,
-            Prefer_Stutter
+            None = 0,
+            Power_Of_Two = 1,
+            Compressed = 2,
+            Palettized = 4,
+            Swizzled = 8,
+            Linear = 16,
+            V16U16 = 32,
+            MIP_Map_Debug_Level = 64,
+            Prefer_Stutter = 128
         }
 
         public string Signature;

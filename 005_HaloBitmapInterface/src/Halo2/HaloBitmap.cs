@@ -170,7 +170,7 @@ namespace HaloBitmapInterface.Halo2
             }
 
             // Checked after parsing, so an imageless tag is rejected only at the end.
-            if(Bitmaps_Count == 0) return false;
+            if(Bitmaps_Count <= 0) return false;
 
             return true;
         }
