@@ -224,9 +224,9 @@ namespace Halo_2_Map_Editor_Launcher
             }
             if (gameLocation != null)
             {
-                // Appended with no separator. For example "C:\Games\Halo 2\" gives "C:\Games\Halo
-                // 2\Maps", so GameInstallDir needs its trailing backslash here.
-                defaultMapsFolder = gameLocation + "Maps"; //all retail halo 2 pc maps live here
+                // Path.Combine adds the separator only when GameInstallDir lacks a trailing one, so
+                // "C:\Games\Halo 2" and "C:\Games\Halo 2\" both give "C:\Games\Halo 2\Maps".
+                defaultMapsFolder = Path.Combine(gameLocation, "Maps"); //all retail halo 2 pc maps live here
             }
 
             // Opened for writing because the handlers save settings as soon as they change.
@@ -363,6 +363,7 @@ namespace Halo_2_Map_Editor_Launcher
                         textfilecompile.Enabled = false;
                     }
                 }
+                fileStream.Close();
             }
         }
 
@@ -592,7 +593,7 @@ namespace Halo_2_Map_Editor_Launcher
                         scenarioTags = scenarioTags.Replace(@"\data\", @"\tags\");
                     }
                     string stringLink = batchCommand;
-                    batchCommand = stringLink + "\"" + toolsLocation + "\\h2tool.exe\" lightmaps \"" + scenarioTags + "\" " + scenarioTagsName + " " + quality; //Adds the lighting option to compile string
+                    batchCommand = stringLink + "\"" + toolsLocation + "\\h2tool.exe\" lightmaps \"" + scenarioTags + "\" \"" + scenarioTagsName + "\" " + quality; //Adds the lighting option to compile string
                 }
                 // The first pass of the recompile option has no pause, so its window closes by
                 // itself and WaitForExit can return.
