@@ -69,7 +69,7 @@ namespace ArchitectLauncher.Tests
         {
             foreach (string Handler in new[] { "LaunchSapien", "LaunchGuerilla", "LaunchHalo2", "LaunchH2ToolWindow" })
                 H.Click(Window, Handler);
-            Assert.Equal(LauncherHarness.AsLogged("cmd.exe /k cd " + H.Kit + "&&h2tool.exe", "h2guerilla.exe", "h2sapien.exe", "halo2.exe"),
+            Assert.Equal(LauncherHarness.AsLogged("cmd.exe /k cd /d " + H.Kit + "&&h2tool.exe", "h2guerilla.exe", "h2sapien.exe", "halo2.exe"),
                 H.Logged(4).OrderBy(L => L, StringComparer.Ordinal));
         }
 

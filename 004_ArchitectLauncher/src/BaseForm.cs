@@ -191,7 +191,7 @@ namespace ArchitectLauncher
         private void LaunchH2ToolWindow(object sender, EventArgs e)
         {
             // /k keeps the console open so h2tool can be run by hand from the tools folder.
-            Process.Start("cmd.exe", @"/k cd " + "\"" + toolsLocation + "\"" + "&&h2tool.exe");
+            Process.Start("cmd.exe", @"/k cd /d " + "\"" + toolsLocation + "\"" + "&&h2tool.exe");
         }
 
         private void LaunchHalo2(object sender, EventArgs e)
@@ -275,9 +275,9 @@ namespace ArchitectLauncher
 
             if (openFileDialog1.ShowDialog() == DialogResult.OK)
             {
-                pathMapFile = openFileDialog1.FileName.ToLowerInvariant();
-                if (pathMapFile.Contains(@".scenario"))
+                if (openFileDialog1.FileName.ToLowerInvariant().Contains(@".scenario"))
                 {
+                    pathMapFile = openFileDialog1.FileName.ToLowerInvariant();
                     packageFilenameText.Text = openFileDialog1.FileName;
                     packageCompileButton.Enabled = true;
                     package_browseLocation = Path.GetDirectoryName(openFileDialog1.FileName);
@@ -357,9 +357,9 @@ namespace ArchitectLauncher
 
             if (openFileDialog1.ShowDialog() == DialogResult.OK)
             {
-                pathAssFile = openFileDialog1.FileName.ToLowerInvariant();
-                if (pathAssFile.Contains(@".ass"))
+                if (openFileDialog1.FileName.ToLowerInvariant().Contains(@".ass"))
                 {
+                    pathAssFile = openFileDialog1.FileName.ToLowerInvariant();
                     LevelFilenameText.Text = openFileDialog1.FileName;
                     levelCompileButton.Enabled = true;
                     level_browseLocation = Path.GetDirectoryName(openFileDialog1.FileName);
