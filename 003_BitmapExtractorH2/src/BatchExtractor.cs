@@ -266,12 +266,14 @@ namespace Bitmap_Extractor_H2
 				{
 					string FileName = "";
 					
-					//Replace Tags with Data
-					FileName = BitmapsList.Items[i].ToString().Replace("tags", "data");
+					//Replace the first Tags (the tags root) with Data
+					FileName = BitmapsList.Items[i].ToString();
+					int TagsRoot = FileName.IndexOf("tags");
+					if (TagsRoot >= 0) FileName = FileName.Remove(TagsRoot, 4).Insert(TagsRoot, "data");
 					//Replace bitmap with the chosen extension
 					FileName = FileName.Replace(".bitmap", ( "." + ExtTagType.Text.ToLower() ) );
-					//Replace double slashses with a single slash
-					FileName = FileName.Replace("\\\\", "\\");
+					//Replace double slashses with a single slash, past a network path's leading pair
+					FileName = FileName.Substring(0, 1) + FileName.Substring(1).Replace("\\\\", "\\");
 					
 					if (InterfaceObj.SaveImageAll(FileName, OverWriteChk.Checked) == false) BadFiles.Add(BitmapsList.Items[i].ToString());
 				}
