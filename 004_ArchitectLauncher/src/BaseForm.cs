@@ -275,9 +275,10 @@ namespace ArchitectLauncher
 
             if (openFileDialog1.ShowDialog() == DialogResult.OK)
             {
-                if (openFileDialog1.FileName.ToLowerInvariant().Contains(@".scenario"))
+                string extfile = openFileDialog1.FileName.ToLowerInvariant();
+                if (extfile.Contains(@".scenario"))
                 {
-                    pathMapFile = openFileDialog1.FileName.ToLowerInvariant();
+                    pathMapFile = extfile;
                     packageFilenameText.Text = openFileDialog1.FileName;
                     packageCompileButton.Enabled = true;
                     package_browseLocation = Path.GetDirectoryName(openFileDialog1.FileName);
@@ -357,9 +358,10 @@ namespace ArchitectLauncher
 
             if (openFileDialog1.ShowDialog() == DialogResult.OK)
             {
-                if (openFileDialog1.FileName.ToLowerInvariant().Contains(@".ass"))
+                string extfile = openFileDialog1.FileName.ToLowerInvariant();
+                if (extfile.Contains(@".ass"))
                 {
-                    pathAssFile = openFileDialog1.FileName.ToLowerInvariant();
+                    pathAssFile = extfile;
                     LevelFilenameText.Text = openFileDialog1.FileName;
                     levelCompileButton.Enabled = true;
                     level_browseLocation = Path.GetDirectoryName(openFileDialog1.FileName);
