@@ -1,6 +1,4 @@
 using System;
-using System.Windows.Forms;
-using TagInterfaceV2;
 
 namespace HaloBitmapInterface.Halo2
 {
