@@ -55,8 +55,6 @@ namespace HaloBitmapInterface
         /// </summary>
         public Halo2.HaloBitmap Halo2Bitmap;
 
-        private Exception E;
-
         /// <summary>
         /// Members are compared by equality throughout, not tested as bits.
         /// </summary>
@@ -78,9 +76,7 @@ namespace HaloBitmapInterface
         {
             if(!File.Exists(FileName)) {
                 ErrorFlag = true;
-                EW = new HBIErrorWriter();
-                E = new Exception("File does not exist.");
-                EW.WriteError(E, FileName);
+                EW.WriteError(new Exception("File does not exist."), FileName);
                 return HaloVersion.FileError;
             }
 
@@ -92,9 +88,7 @@ namespace HaloBitmapInterface
             // instead.
             if(ER.Length == 0) {
                 ErrorFlag = true;
-                EW = new HBIErrorWriter();
-                E = new Exception("File is corrupt.");
-                EW.WriteError(E, FileName);
+                EW.WriteError(new Exception("File is corrupt."), FileName);
                 ER.Close();
                 return HaloVersion.FileError;
             }
@@ -105,19 +99,15 @@ namespace HaloBitmapInterface
             switch(ER.ReadASCIIString(4)) {
                 case "bitm":
                     ER.Close();
-                    ER = null;
                     ErrorFlag = false;
                     return HaloVersion.HaloCE;
                 case "mtib":
                     ER.Close();
-                    ER = null;
                     ErrorFlag = false;
                     return HaloVersion.Halo2Vista;
                 default:
                     ErrorFlag = true;
-                    EW = new HBIErrorWriter();
-                    E = new Exception("Unknown file type.");
-                    EW.WriteError(E, FileName);
+                    EW.WriteError(new Exception("Unknown file type."), FileName);
                     ER.Close();
                     return HaloVersion.Unknown;
             }            
@@ -133,41 +123,31 @@ namespace HaloBitmapInterface
         {
             if(!File.Exists(System.Windows.Forms.Application.StartupPath + "\\DevIL.dll")) {
                 ErrorFlag = true;
-                EW = new HBIErrorWriter();
-                E = new Exception("DevIL.dll is missing.");
-                EW.WriteError(E, BitmapFile);
+                EW.WriteError(new Exception("DevIL.dll is missing."), BitmapFile);
                 return;
             }
 
             if(!File.Exists(System.Windows.Forms.Application.StartupPath + "\\ILU.dll")) {
                 ErrorFlag = true;
-                EW = new HBIErrorWriter();
-                E = new Exception("ILU.dll is missing.");
-                EW.WriteError(E, BitmapFile);
+                EW.WriteError(new Exception("ILU.dll is missing."), BitmapFile);
                 return;
             }
 
             if(!File.Exists(System.Windows.Forms.Application.StartupPath + "\\ILUT.dll")) {
                 ErrorFlag = true;
-                EW = new HBIErrorWriter();
-                E = new Exception("ILUT.dll is missing.");
-                EW.WriteError(E, BitmapFile);
+                EW.WriteError(new Exception("ILUT.dll is missing."), BitmapFile);
                 return;
             }
 
             if(!File.Exists(System.Windows.Forms.Application.StartupPath + "\\TagInterfaceV2.dll")) {
                 ErrorFlag = true;
-                EW = new HBIErrorWriter();
-                E = new Exception("TagInterfaceV2.dll is missing.");
-                EW.WriteError(E, BitmapFile);
+                EW.WriteError(new Exception("TagInterfaceV2.dll is missing."), BitmapFile);
                 return;
             }
 
             if(!File.Exists(System.Windows.Forms.Application.StartupPath + "\\Tao.DevIl.dll")) {
                 ErrorFlag = true;
-                EW = new HBIErrorWriter();
-                E = new Exception("Tao.DevIl.dll is missing.");
-                EW.WriteError(E, BitmapFile);
+                EW.WriteError(new Exception("Tao.DevIl.dll is missing."), BitmapFile);
                 return;
             }
 
@@ -199,9 +179,7 @@ namespace HaloBitmapInterface
             // fixed header fields well beyond offset 64.
             if(ER.Length < 192) {
                 ErrorFlag = true;
-                HBIErrorWriter EW = new HBIErrorWriter();
-                Exception E = new Exception("No bitmaps to extract.");
-                EW.WriteError(E, FileOpen);
+                EW.WriteError(new Exception("No bitmaps to extract."), FileOpen);
                 ER.Close();
                 return;
             }
@@ -210,7 +188,7 @@ namespace HaloBitmapInterface
             ER.Position = 64;
             switch(Version) {
                 case HaloVersion.HaloCE:
-                    Halo1Bitmap = new global::HaloBitmapInterface.Halo1.HaloBitmap();
+                    Halo1Bitmap = new Halo1.HaloBitmap();
                     // Byte order must be set before Load: HaloCE tags are read big-endian and
                     // Halo2Vista tags little-endian, matching the reversed class string seen in
                     // GetVersion.
@@ -218,7 +196,7 @@ namespace HaloBitmapInterface
                     ErrorFlag = !Halo1Bitmap.Load(ER);
                     break;
                 case HaloVersion.Halo2Vista:
-                    Halo2Bitmap = new global::HaloBitmapInterface.Halo2.HaloBitmap();
+                    Halo2Bitmap = new Halo2.HaloBitmap();
                     ER.State = EndianState.Little;
                     ErrorFlag = !Halo2Bitmap.Load(ER);
                     break;
@@ -253,15 +231,9 @@ namespace HaloBitmapInterface
 
                         // An image's data starts at the pixel block base plus that image's own
                         // offset. For example, base 1000 and offset 4096 seek to 5096.
-                        ER.Position = (int)Halo1Bitmap.Pixel_Data_Base_Address + (int)Halo1Bitmap.Bitmaps[BitmapNumber].Pixel_Offset;
-
-                        RawBitmapData = new byte[Halo1Bitmap.Bitmaps[BitmapNumber].Pixel_Count];
+                        ER.Position = Halo1Bitmap.Pixel_Data_Base_Address + Halo1Bitmap.Bitmaps[BitmapNumber].Pixel_Offset;
 
                         RawBitmapData = ER.ReadBytes((int)Halo1Bitmap.Bitmaps[BitmapNumber].Pixel_Count);
-
-                        // DDSBuilder's result replaces this buffer. The 128 matches the DDS magic
-                        // plus header: 4 + 124 bytes.
-                        DDSFile = new byte[Halo1Bitmap.Bitmaps[BitmapNumber].Pixel_Count + 128];
 
                         // Height is passed before Width; keep this order to match DDSBuilder's
                         // parameters. The final true asks for mip levels.
@@ -276,13 +248,9 @@ namespace HaloBitmapInterface
                         break;
                     case HaloVersion.Halo2Vista:
 
-                        ER.Position = (int)Halo2Bitmap.Pixel_Data_Base_Address + (int)Halo2Bitmap.Bitmaps[BitmapNumber].Pixel_Offset;
-
-                        RawBitmapData = new byte[Halo2Bitmap.Bitmaps[BitmapNumber].Pixel_Count];
+                        ER.Position = Halo2Bitmap.Pixel_Data_Base_Address + Halo2Bitmap.Bitmaps[BitmapNumber].Pixel_Offset;
 
                         RawBitmapData = ER.ReadBytes((int)Halo2Bitmap.Bitmaps[BitmapNumber].Pixel_Count);
-
-                        DDSFile = new byte[Halo2Bitmap.Bitmaps[BitmapNumber].Pixel_Count + 128];
 
                         DDSFile = DIL.DDSBuilder( RawBitmapData
                                                 , Halo2Bitmap.Bitmaps[BitmapNumber].Height
@@ -300,14 +268,11 @@ namespace HaloBitmapInterface
             }
             catch(Exception E) {
                 ER.Close();
-                HBIErrorWriter EW = new HBIErrorWriter();
                 EW.WriteError(E, FileOpen);
                 return null;
             }
 
-            System.Drawing.Bitmap Load = DIL.DevILLoad(DDSFile, DevILImageFormat.DDS, Scale_Type, DevILScaleFilter.BELL, ScaleWidth, ScaleHeight);
-
-            return Load;
+            return DIL.DevILLoad(DDSFile, DevILImageFormat.DDS, Scale_Type, DevILScaleFilter.BELL, ScaleWidth, ScaleHeight);
         }
 
         /// <summary>
@@ -337,13 +302,9 @@ namespace HaloBitmapInterface
                             // Each image gets a new reader, closed at the end of its own
                             // iteration.
                             ER = new EndianReader(FileOpen);
-                            ER.Position = (int)Halo1Bitmap.Pixel_Data_Base_Address + (int)Halo1Bitmap.Bitmaps[a].Pixel_Offset;
-
-                            RawBitmapData = new byte[Halo1Bitmap.Bitmaps[a].Pixel_Count];
+                            ER.Position = Halo1Bitmap.Pixel_Data_Base_Address + Halo1Bitmap.Bitmaps[a].Pixel_Offset;
 
                             RawBitmapData = ER.ReadBytes((int)Halo1Bitmap.Bitmaps[a].Pixel_Count);
-
-                            DDSFile = new byte[Halo1Bitmap.Bitmaps[a].Pixel_Count + 128];
 
                             DDSFile = DIL.DDSBuilder( RawBitmapData
                                                  , Halo1Bitmap.Bitmaps[a].Height
@@ -369,13 +330,9 @@ namespace HaloBitmapInterface
                         for(int a = 0; a < Halo2Bitmap.Bitmaps.Count; a++) {
 
                             ER = new EndianReader(FileOpen);
-                            ER.Position = (int)Halo2Bitmap.Pixel_Data_Base_Address + (int)Halo2Bitmap.Bitmaps[a].Pixel_Offset;
-
-                            RawBitmapData = new byte[Halo2Bitmap.Bitmaps[a].Pixel_Count];
+                            ER.Position = Halo2Bitmap.Pixel_Data_Base_Address + Halo2Bitmap.Bitmaps[a].Pixel_Offset;
 
                             RawBitmapData = ER.ReadBytes((int)Halo2Bitmap.Bitmaps[a].Pixel_Count);
-
-                            DDSFile = new byte[Halo2Bitmap.Bitmaps[a].Pixel_Count + 128];
 
                             DDSFile = DIL.DDSBuilder( RawBitmapData
                                                  , Halo2Bitmap.Bitmaps[a].Height
@@ -403,7 +360,6 @@ namespace HaloBitmapInterface
             }
             catch(Exception E) {
                 ER?.Close();
-                HBIErrorWriter EW = new HBIErrorWriter();
                 EW.WriteError(E, FileOpen);
                 return false;
             }            
@@ -432,13 +388,9 @@ namespace HaloBitmapInterface
                 switch(Version) {
                     case HaloVersion.HaloCE:
             
-                            ER.Position = (int)Halo1Bitmap.Pixel_Data_Base_Address + (int)Halo1Bitmap.Bitmaps[BitmapNumber].Pixel_Offset;
-
-                            RawBitmapData = new byte[Halo1Bitmap.Bitmaps[BitmapNumber].Pixel_Count];
+                            ER.Position = Halo1Bitmap.Pixel_Data_Base_Address + Halo1Bitmap.Bitmaps[BitmapNumber].Pixel_Offset;
 
                             RawBitmapData = ER.ReadBytes((int)Halo1Bitmap.Bitmaps[BitmapNumber].Pixel_Count);
-
-                            DDSFile = new byte[Halo1Bitmap.Bitmaps[BitmapNumber].Pixel_Count + 128];
 
                             DDSFile = DIL.DDSBuilder( RawBitmapData
                                                  , Halo1Bitmap.Bitmaps[BitmapNumber].Height
@@ -459,13 +411,9 @@ namespace HaloBitmapInterface
                         break;
                     case HaloVersion.Halo2Vista:
             
-                            ER.Position = (int)Halo2Bitmap.Pixel_Data_Base_Address + (int)Halo2Bitmap.Bitmaps[BitmapNumber].Pixel_Offset;
-
-                            RawBitmapData = new byte[Halo2Bitmap.Bitmaps[BitmapNumber].Pixel_Count];
+                            ER.Position = Halo2Bitmap.Pixel_Data_Base_Address + Halo2Bitmap.Bitmaps[BitmapNumber].Pixel_Offset;
 
                             RawBitmapData = ER.ReadBytes((int)Halo2Bitmap.Bitmaps[BitmapNumber].Pixel_Count);
-
-                            DDSFile = new byte[Halo2Bitmap.Bitmaps[BitmapNumber].Pixel_Count + 128];
 
                             DDSFile = DIL.DDSBuilder( RawBitmapData
                                                  , Halo2Bitmap.Bitmaps[BitmapNumber].Height
@@ -492,7 +440,6 @@ namespace HaloBitmapInterface
                 // The reader was opened before the try, so it is closed here as well as on the
                 // success path.
                 ER.Close();
-                HBIErrorWriter EW = new HBIErrorWriter();
                 EW.WriteError(E, FileOpen);
                 return false;
             }

@@ -284,11 +284,11 @@ namespace HaloBitmapInterface.Halo1
             Bitmap_Type = (BitmapType_2)ER.ReadUInt16();
             Bitmap_Pixel_Format = (BitmapDataFormat)ER.ReadUInt16();
             // A negative flag word has 128 added before it is stored.
-            int b = ((int)ER.ReadInt16());
+            int b = ER.ReadInt16();
             if(b < 0) {
               b += 128;  
             }
-            Bitmap_Flags = (BitmapFlags)((short)b);
+            Bitmap_Flags = (BitmapFlags)b;
 
             Registration_X = ER.ReadUInt16();
             Registration_Y = ER.ReadUInt16();

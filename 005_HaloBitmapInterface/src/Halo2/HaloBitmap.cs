@@ -288,16 +288,14 @@ namespace HaloBitmapInterface.Halo2
                 Width = ER.ReadUInt16();
                 Height = ER.ReadUInt16();
                 Depth = ER.ReadUInt16();
-                // The short casts keep values above 32767 negative, as the enums' underlying type
-                // holds them.
-                Bitmap_Type = (BitmapType_2)((short)ER.ReadUInt16());
-                Bitmap_Pixel_Format = (BitmapDataFormat)((short)ER.ReadUInt16());
+                Bitmap_Type = (BitmapType_2)ER.ReadUInt16();
+                Bitmap_Pixel_Format = (BitmapDataFormat)ER.ReadUInt16();
                 // A negative flag word has 128 added before it is stored.
-                int b = ((int)ER.ReadInt16());
+                int b = ER.ReadInt16();
                 if(b < 0) {
                     b += 128;
                 }
-                Bitmap_Flags = (BitmapFlags)((short)b);
+                Bitmap_Flags = (BitmapFlags)b;
 
                 Registration_X = ER.ReadUInt16();
                 Registration_Y = ER.ReadUInt16();
