@@ -65,7 +65,7 @@ namespace Halo_2_Map_Editor_Launcher.Tests
         public void LevelCompileRunsTheChosenStepsWithTheLightQuality()
         {
             string StartLabel = Get<Label>("quality").Text;
-            H.Click(Window, "trackBar1_Scroll");
+            H.Click(Window, "lightquality_Scroll");
             Assert.Equal(StartLabel, Get<Label>("quality").Text);
 
             string Ass = H.NewFile("data/scenarios/foo/structure/foo.ass", new byte[1]);

@@ -452,7 +452,7 @@ namespace Halo_2_Map_Editor_Launcher
             this.lightquality.Size = new System.Drawing.Size(312, 63);
             this.lightquality.TabIndex = 9;
             this.lightquality.Value = 5;
-            this.lightquality.Scroll += new System.EventHandler(this.trackBar1_Scroll);
+            this.lightquality.Scroll += new System.EventHandler(this.lightquality_Scroll);
             // 
             // panel19
             // 

@@ -50,7 +50,7 @@ namespace Halo_2_Map_Editor_Launcher
         /// the lighting arguments in levelcompile_Click. Scroll fires only when the user moves the
         /// bar, so setting Value in code does not update the label.
         /// </summary>
-        private void trackBar1_Scroll(object sender, EventArgs e)
+        private void lightquality_Scroll(object sender, EventArgs e)
         {
             if (lightquality.Value == 0)
             {
@@ -313,7 +313,7 @@ namespace Halo_2_Map_Editor_Launcher
         {
             OpenFileDialog read_file = new OpenFileDialog();
             read_file.Title = "Browse for .ass File";
-            read_file.InitialDirectory = @BrowseAss;
+            read_file.InitialDirectory = BrowseAss;
             read_file.Filter = ".ASS files (*.ass)|*.ass";
             read_file.FilterIndex = 2;
             read_file.RestoreDirectory = true;
@@ -336,7 +336,7 @@ namespace Halo_2_Map_Editor_Launcher
         {
             OpenFileDialog read_file = new OpenFileDialog();
             read_file.Title = "Browse for unicode .txt files";
-            read_file.InitialDirectory = @BrowseText;
+            read_file.InitialDirectory = BrowseText;
             read_file.Filter = "unicode .txt files (*.txt)|*.txt";
             read_file.FilterIndex = 2;
             read_file.RestoreDirectory = true;
@@ -371,7 +371,7 @@ namespace Halo_2_Map_Editor_Launcher
         {
             OpenFileDialog read_file = new OpenFileDialog();
             read_file.Title = "Browse for supported image files";
-            read_file.InitialDirectory = @BrowseBitmap;
+            read_file.InitialDirectory = BrowseBitmap;
             read_file.Filter = "All files (*.*)|*.*|Supported image files (*.tif, *.tga, *.jpg, *.bmp)|*.tif;*.tga;*.jpg;*.bmp";
             // FilterIndex is 1-based, so 2 preselects the supported image types rather than all
             // files.
@@ -390,7 +390,7 @@ namespace Halo_2_Map_Editor_Launcher
         {
             OpenFileDialog read_file = new OpenFileDialog();
             read_file.Title = "Browse for scenario files";
-            read_file.InitialDirectory = @BrowsePackage;
+            read_file.InitialDirectory = BrowsePackage;
             read_file.Filter = "Halo Scenario (*.scenario)|*.scenario";
             read_file.FilterIndex = 2;
             read_file.RestoreDirectory = true;
@@ -448,8 +448,8 @@ namespace Halo_2_Map_Editor_Launcher
         {
             if (File.Exists(bitmaptxt.Text)) //Just in case somebody deletes the file a split second after selecting it, there will be no crash
             {
-                string filePatha = Path.GetDirectoryName(bitmaptxt.Text);
-                Process.Start("cmd.exe", "/C \"\"" + toolsLocation + "\\h2tool.exe\" bitmaps \"" + filePatha + "\"&&pause\"");
+                string filePath = Path.GetDirectoryName(bitmaptxt.Text);
+                Process.Start("cmd.exe", "/C \"\"" + toolsLocation + "\\h2tool.exe\" bitmaps \"" + filePath + "\"&&pause\"");
             }
         }
 
@@ -530,7 +530,7 @@ namespace Halo_2_Map_Editor_Launcher
                     lightOpt = true;
                     compileTwo = true;
                 }
-                // Tool arguments in the same order as the labels in trackBar1_Scroll.
+                // Tool arguments in the same order as the labels in lightquality_Scroll.
                 if (lightquality.Value == 0) //sets lighting quality
                 {
                     quality = "checkerboard";
@@ -569,8 +569,7 @@ namespace Halo_2_Map_Editor_Launcher
                 }
                 if (compileOpt) //Sets compile command string
                 {
-                    string stringLink = batchCommand;
-                    batchCommand = stringLink + "\"" + toolsLocation + "\\h2tool.exe\" structure-new-from-ass \"" + asstxt.Text + "\" yes"; //Compiles .ass file
+                    batchCommand = batchCommand + "\"" + toolsLocation + "\\h2tool.exe\" structure-new-from-ass \"" + asstxt.Text + "\" yes"; //Compiles .ass file
                     if (lightOpt)
                     {
                         // Joining with && means lighting runs only when the structure import exits
@@ -592,8 +591,7 @@ namespace Halo_2_Map_Editor_Launcher
                     {
                         scenarioTags = scenarioTags.Replace(@"\data\", @"\tags\");
                     }
-                    string stringLink = batchCommand;
-                    batchCommand = stringLink + "\"" + toolsLocation + "\\h2tool.exe\" lightmaps \"" + scenarioTags + "\" \"" + scenarioTagsName + "\" " + quality; //Adds the lighting option to compile string
+                    batchCommand = batchCommand + "\"" + toolsLocation + "\\h2tool.exe\" lightmaps \"" + scenarioTags + "\" \"" + scenarioTagsName + "\" " + quality; //Adds the lighting option to compile string
                 }
                 // The first pass of the recompile option has no pause, so its window closes by
                 // itself and WaitForExit can return.
@@ -607,9 +605,8 @@ namespace Halo_2_Map_Editor_Launcher
                 compileRun.WaitForExit();
                 if (compileTwo)
                 {
-                    batchCommand = null;
                     // Second structure import after lighting. The form does not wait for this one.
-                    batchCommand = batchCommand + "\"" + toolsLocation + "\\h2tool.exe\" structure-new-from-ass \"" + asstxt.Text + "\" yes";
+                    batchCommand = "\"" + toolsLocation + "\\h2tool.exe\" structure-new-from-ass \"" + asstxt.Text + "\" yes";
                     batchCommand = batchCommand + "&&pause";
                     Process.Start("cmd.exe", "/C \"" + batchCommand + "\"");
                     //does it again...if the user selects that option
@@ -625,7 +622,7 @@ namespace Halo_2_Map_Editor_Launcher
             {
                 OpenFileDialog read_file = new OpenFileDialog();
                 read_file.Title = "Browse for Gravemind";
-                read_file.InitialDirectory = @Gravemind;
+                read_file.InitialDirectory = Gravemind;
                 read_file.Filter = "Gravemind (*.exe)|*.exe";
                 read_file.FilterIndex = 2;
                 read_file.RestoreDirectory = true;
@@ -647,7 +644,7 @@ namespace Halo_2_Map_Editor_Launcher
             {
                 OpenFileDialog read_file = new OpenFileDialog();
                 read_file.Title = "Browse for Entity";
-                read_file.InitialDirectory = @Entity;
+                read_file.InitialDirectory = Entity;
                 read_file.Filter = "Entity (*.exe)|*.exe";
                 read_file.FilterIndex = 2;
                 read_file.RestoreDirectory = true;
@@ -669,7 +666,7 @@ namespace Halo_2_Map_Editor_Launcher
             {
                 OpenFileDialog read_file = new OpenFileDialog();
                 read_file.Title = "Browse for Alteration";
-                read_file.InitialDirectory = @Alteration;
+                read_file.InitialDirectory = Alteration;
                 read_file.Filter = "Alteration (*.exe)|*.exe";
                 read_file.FilterIndex = 2;
                 read_file.RestoreDirectory = true;
@@ -691,7 +688,7 @@ namespace Halo_2_Map_Editor_Launcher
             {
                 OpenFileDialog read_file = new OpenFileDialog();
                 read_file.Title = "Browse for 3DS MAX";
-                read_file.InitialDirectory = @MAX;
+                read_file.InitialDirectory = MAX;
                 read_file.Filter = "3DS MAX (*.exe)|*.exe";
                 read_file.FilterIndex = 2;
                 read_file.RestoreDirectory = true;
