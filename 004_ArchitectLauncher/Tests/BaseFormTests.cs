@@ -56,10 +56,10 @@ namespace ArchitectLauncher.Tests
             var Label = Get<Label>("LightQualityText");
             Assert.Equal("Low", Label.Text);
             Bar.Value = 0;
-            H.Click(Window, "trackBar1_Scroll");
+            H.Click(Window, "LightQualityBar_Scroll");
             Assert.Equal("Checkerboard", Label.Text);
             Bar.Value = 8;
-            H.Click(Window, "trackBar1_Scroll");
+            H.Click(Window, "LightQualityBar_Scroll");
             Assert.Equal("Super", Label.Text);
             Assert.Equal((Label.Parent.Width - Label.Width) / 2, Label.Left);
         }

@@ -96,7 +96,7 @@ namespace ArchitectLauncher
             resources.ApplyResources(this.SpecificTasksGroupBox, "SpecificTasksGroupBox");
             this.SpecificTasksGroupBox.Name = "SpecificTasksGroupBox";
             this.SpecificTasksGroupBox.TabStop = false;
-            this.SpecificTasksGroupBox.Enter += new System.EventHandler(this.groupBox1_Enter);
+            this.SpecificTasksGroupBox.Enter += new System.EventHandler(this.SpecificTasksGroupBox_Enter);
             // 
             // TasksTabs
             // 
@@ -207,7 +207,7 @@ namespace ArchitectLauncher
             this.LightQualityBar.Name = "LightQualityBar";
             this.LightQualityBar.TickStyle = System.Windows.Forms.TickStyle.TopLeft;
             this.LightQualityBar.Value = 5;
-            this.LightQualityBar.Scroll += new System.EventHandler(this.trackBar1_Scroll);
+            this.LightQualityBar.Scroll += new System.EventHandler(this.LightQualityBar_Scroll);
             // 
             // TextTab
             // 

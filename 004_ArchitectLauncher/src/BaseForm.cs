@@ -101,7 +101,7 @@ namespace ArchitectLauncher
             {
                 // First run: write all four browse folders as the tools folder, so later loads
                 // find every value present.
-                app_browseKey = Registry.CurrentUser.CreateSubKey(@"SOFTWARE\DrateLin\Architect Launcher");
+                app_browseKey = Registry.CurrentUser.CreateSubKey(BaseForm.APP_KEY_LOCATION);
                 if (app_browseKey != null)
                 {
                     app_browseKey.SetValue("level_browseLocation", toolsLocation);
@@ -137,7 +137,7 @@ namespace ArchitectLauncher
             }
         }
 
-        private void groupBox1_Enter(object sender, EventArgs e)
+        private void SpecificTasksGroupBox_Enter(object sender, EventArgs e)
         {
 
         }
@@ -406,7 +406,7 @@ namespace ArchitectLauncher
             }
 
             // The bar runs 0..8 (designer Maximum = 8), worst to best. These indices must stay in
-            // step with the labels in trackBar1_Scroll.
+            // step with the labels in LightQualityBar_Scroll.
             switch (LightQualityBar.Value)
             {
                 case 0:
@@ -477,7 +477,7 @@ namespace ArchitectLauncher
                     filepath = filepath.Replace(@"\data\", @"\tags\");
                 }
                 compileLevel += "\"" + toolsLocation + @"\h2tool.exe" + "\"" + " lightmaps " + "\"" + filepath + "\"" + @" "
-                + "" + filenameAss 
+                + filenameAss 
                 + @" "
                 + lightmapQuality;
             }
@@ -519,7 +519,7 @@ namespace ArchitectLauncher
         /// <summary>
         /// Label texts per bar position; keep in step with the quality words in level_Compile.
         /// </summary>
-        private void trackBar1_Scroll(object sender, EventArgs e)
+        private void LightQualityBar_Scroll(object sender, EventArgs e)
         {
             switch (LightQualityBar.Value)
             {
