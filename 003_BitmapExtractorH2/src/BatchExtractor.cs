@@ -249,7 +249,7 @@ namespace Bitmap_Extractor_H2
 			BadFiles = new List<string>();
 			PF = new ProgressForm();
 			
-			PF.TOProgBar.Maximum = (int)BitmapsList.Items.Count;
+			PF.TOProgBar.Maximum = BitmapsList.Items.Count;
 			PF.TOProgBar.Step = 1;
 			PF.Show();
 			
@@ -264,10 +264,8 @@ namespace Bitmap_Extractor_H2
 				var InterfaceObj = new HaloBitmapInterface.HaloBitmapInterface(BitmapsList.Items[i].ToString(), 0);
 				if (InterfaceObj.ErrorFlag == false)
 				{
-					string FileName = "";
-					
 					//Replace the first Tags (the tags root) with Data
-					FileName = BitmapsList.Items[i].ToString();
+					string FileName = BitmapsList.Items[i].ToString();
 					int TagsRoot = FileName.IndexOf("tags");
 					if (TagsRoot >= 0) FileName = FileName.Remove(TagsRoot, 4).Insert(TagsRoot, "data");
 					//Replace bitmap with the chosen extension
@@ -294,7 +292,6 @@ namespace Bitmap_Extractor_H2
 				F.Text = "Erroneous Tags";
 				F.LoadBadFiles(BadFiles);
 				F.ShowDialog();
-				F = null;
 			}
 			else MessageBox.Show("Extraction Complete.\nNo Errors.", "Complete!");
 			Enabled = true;

@@ -64,7 +64,7 @@ namespace Bitmap_Extractor_H2
 
             AlwaysOverwrite = br.ReadBoolean();
             BatchOverwrite = br.ReadBoolean();
-            BatchExtractExtension = (int)br.ReadByte();
+            BatchExtractExtension = br.ReadByte();
             br.BaseStream.Position += 1;
             BackgrndColor = System.Drawing.Color.FromArgb(br.ReadInt32());
             br.BaseStream.Position += 8;
