@@ -432,12 +432,10 @@ Module Module1
     Public Function LoadString(ByRef offset As Double) As String
         Dim i
         Dim j
-        Dim temp
         Dim tempStr As String
         i = offset
         tempStr = ""
         j = 0
-        temp = 0
         Do
             tempStr = tempStr & Chr(ByteArray(i))
             j = j + 1

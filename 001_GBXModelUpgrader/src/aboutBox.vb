@@ -6,7 +6,7 @@ NotInheritable Partial Public Class aboutBox
     ''' </summary>
     Public visibilityVal As Single = 0.01
 
-    Private Sub SplashScreen1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub aboutBox_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' With the starting value 0.01 this is sin(-0.49π), about -1.
         Me.Opacity = Math.Sin((visibilityVal - 0.5) * Math.PI)
         Me.TimerLoad.Enabled = True
